@@ -758,6 +758,8 @@ Public Class FindExpress
                 GridTableStyle.GridColumnStyles.Add(GridColumnStyle)
                 GridColumnStyle.Dispose()
             Next i
+            ' Each search replaces the previous style, which has the same MappingName.
+            grdData.TableStyles.Clear()
             grdData.TableStyles.Add(GridTableStyle)
             GridTableStyle.Dispose()
             ' Widens the control and its form when the columns don't fit, leaving a margin for the
