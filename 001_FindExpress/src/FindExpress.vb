@@ -755,6 +755,9 @@ Public Class FindExpress
                 GridColumnStyle.Width = _FieldsArrayListItem.ColWidth
                 wColWidthSum = wColWidthSum + GridColumnStyle.Width
                 GridColumnStyle.Alignment = _FieldsArrayListItem.Alignment
+                ' A click on a cell gives the column's edit box the focus, and that box never
+                ' passes Enter or F5 on to grdData_KeyUp. Disabled, it leaves the keys to the grid.
+                GridColumnStyle.TextBox.Enabled = False
                 GridTableStyle.GridColumnStyles.Add(GridColumnStyle)
                 GridColumnStyle.Dispose()
             Next i
