@@ -33,14 +33,6 @@ Public Class ControlTests
         End Get
     End Property
 
-    Private Function GridIds() As List(Of Integer)
-        Dim ids As New List(Of Integer)
-        For Each row As DataRowView In CType(Grid.DataSource, DataView)
-            ids.Add(CInt(row("ID")))
-        Next
-        Return ids
-    End Function
-
     <Fact>
     Public Sub Search_ByTextPrefix_ShowsMatchingRowsAndOnlyDisplayFields()
         fe.FindField = "Surname"
@@ -48,7 +40,7 @@ Public Class ControlTests
         fe.FindValue = "Pap"
         Part(Of Button)(fe, "BtnFind").PerformClick()
 
-        Assert.Equal(New List(Of Integer) From {1, 3}, GridIds())
+        Assert.Equal(New List(Of Integer) From {1, 3}, GridIds(fe))
         Dim shown = CType(Grid.DataSource, DataView).Table.Columns
         Assert.Equal(2, shown.Count)
         Assert.Equal("Surname", shown(1).ColumnName)
@@ -59,7 +51,7 @@ Public Class ControlTests
         ' Enter in the find box searches again, here with a quote that must stay literal.
         Part(Of TextBox)(fe, "txtFind").Text = "O'B"
         PressKey(Part(Of TextBox)(fe, "txtFind"), Keys.Enter)
-        Assert.Equal(New List(Of Integer) From {2}, GridIds())
+        Assert.Equal(New List(Of Integer) From {2}, GridIds(fe))
         Assert.Empty(errors)
     End Sub
 End Class
