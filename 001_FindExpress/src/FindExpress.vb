@@ -422,6 +422,7 @@ Public Class FindExpress
         _FontButton = New Font(MyBase.Font, MyBase.Font.Style)
         _FontHeaderGrid = New Font(MyBase.Font, MyBase.Font.Style)
         _FontTextGrid = New Font(MyBase.Font, MyBase.Font.Style)
+        _VisibleGridHeaders = grdData.ColumnHeadersVisible
         _strAbout = "FindExpress 1.0 - By Jane Doe"
     End Sub
 
@@ -746,6 +747,8 @@ Public Class FindExpress
             GridTableStyle.HeaderForeColor = _ForeColorHeaderGrid
             GridTableStyle.HeaderBackColor = _BackColorHeaderGrid
             GridTableStyle.HeaderFont = _FontHeaderGrid
+            GridTableStyle.SelectionForeColor = _ForeColorSelectGrid
+            GridTableStyle.SelectionBackColor = _BackColorSelectGrid
 
             For i = 0 To _FieldsArrayList.Count - 1
                 _FieldsArrayListItem = _FieldsArrayList(i)
@@ -857,9 +860,9 @@ Public Class FindExpress
             Exit Sub
         Else
             Dim dr As Integer = grdData.CurrentRowIndex
-            ' With no current row the index is negative. The returned value is then cleared and
-            ' OnSelected is not raised.
-            If dr >= 0 Then
+            ' With no current row the index is negative, or 0 on a grid with no rows. The returned
+            ' value is then cleared and OnSelected is not raised.
+            If dr >= 0 And dr < Me._objDataView.Count Then
                 ' CurrentRowIndex is a position in _objDataView, the grid's data source.
                 ' ReturnField must name a column of the copied table, which holds only the display
                 ' fields, so the return field has to be one of them.
