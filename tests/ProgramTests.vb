@@ -75,4 +75,21 @@ Public Class ProgramTests
         Assert.False(stillOpen)
         Assert.Equal("", Part(Of TextBox)(main, "txtCode").Text)
     End Sub
+
+    <Fact>
+    Public Sub ControlError_ShowsItsMessage_AndTheDialogStaysOpen()
+        Dim shown As String = Nothing, stillOpen As Boolean
+        RunModal(Sub() Part(Of Button)(main, "btnFindExpress").PerformClick(),
+                 Sub(dlg)
+                     Search(Part(Of FindExpress.FindExpress)(dlg, "FindExpress1"), "Π*Α")
+                     stillOpen = dlg.Visible
+                     dlg.Close()
+                 End Sub,
+                 Sub(box)
+                     shown = MessageText(box)
+                     box.Close()
+                 End Sub)
+        Assert.StartsWith("Πρόβλημα στη FindData", shown)
+        Assert.True(stillOpen)
+    End Sub
 End Class

@@ -40,8 +40,10 @@ Module UiHelpers
     End Function
 
     Function GridIds(ByVal fe As FindExpress.FindExpress) As List(Of Integer)
+        Dim view = CType(Part(Of DataGrid)(fe, "grdData").DataSource, DataView)
+        If view Is Nothing Then Return Nothing
         Dim ids As New List(Of Integer)
-        For Each row As DataRowView In CType(Part(Of DataGrid)(fe, "grdData").DataSource, DataView)
+        For Each row As DataRowView In view
             ids.Add(CInt(row("ID")))
         Next
         Return ids
