@@ -142,7 +142,7 @@ Partial Class frmDisplayFieldsEditor
         'frmDisplayFieldsEditor
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
-        Me.ClientSize = New System.Drawing.Size(344, 216)
+        Me.ClientSize = New System.Drawing.Size(344, 232)
         Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.btnCancel, Me.btnOK, Me.cboAlignment, Me.Label4, Me.txtWidth, Me.Label3, Me.txtCaption, Me.Label2, Me.BtnDownArrow, Me.btnUpArrow, Me.chkListFields, Me.Label1})
         Me.MaximizeBox = False
         Me.MinimizeBox = False
