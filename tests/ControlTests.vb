@@ -11,17 +11,8 @@ Public Class ControlTests
     Private ReadOnly errors As New List(Of String)
 
     Public Sub New()
-        Dim tbl As New DataTable("Students")
-        tbl.Columns.Add("ID", GetType(Integer))
-        tbl.Columns.Add("Surname", GetType(String))
-        tbl.Columns.Add("Enrolled", GetType(DateTime))
-        tbl.Columns.Add("Active", GetType(Boolean))
-        tbl.Rows.Add(1, "Papas", #9/10/2004#, True)
-        tbl.Rows.Add(2, "O'Brien", #9/11/2004#, False)
-        tbl.Rows.Add(3, "Papadakis", #9/12/2005#, True)
-        tbl.Rows.Add(4, "Nikolaou", #9/10/2004#, False)
         host.Controls.Add(fe)
-        fe.DataTableSource = tbl
+        fe.DataTableSource = StudentsTable()
         AddHandler fe.OnErrorFindExpress, Sub() errors.Add(fe.ErrorMsg)
         host.Show()
     End Sub

@@ -35,6 +35,19 @@ Module UiHelpers
         Return Nothing
     End Function
 
+    Function StudentsTable() As DataTable
+        Dim tbl As New DataTable("Students")
+        tbl.Columns.Add("ID", GetType(Integer))
+        tbl.Columns.Add("Surname", GetType(String))
+        tbl.Columns.Add("Enrolled", GetType(DateTime))
+        tbl.Columns.Add("Active", GetType(Boolean))
+        tbl.Rows.Add(1, "Papas", #9/10/2004#, True)
+        tbl.Rows.Add(2, "O'Brien", #9/11/2004#, False)
+        tbl.Rows.Add(3, "Papadakis", #9/12/2005#, True)
+        tbl.Rows.Add(4, "Nikolaou", #9/10/2004#, False)
+        Return tbl
+    End Function
+
     Function Part(Of T As Control)(ByVal owner As Control, ByVal name As String) As T
         Return CType(owner.Controls.Find(name, True)(0), T)
     End Function
@@ -66,22 +79,23 @@ Module UiHelpers
                     Dim tmr As New Timer With {.Interval = 50}
                     timers.Add(tmr)
                     AddHandler tmr.Tick, Sub()
-                                             For Each f As Form In Application.OpenForms
-                                                 If f.Modal AndAlso f.Visible AndAlso Not seen.Contains(f) Then
-                                                     tmr.Stop()
-                                                     seen.Add(f)
-                                                     watch()
-                                                     Try
-                                                         If seen.Count > answers.Length Then Throw New Exception("Unexpected window: " & f.Text & " " & MessageText(f))
-                                                         answers(seen.Count - 1)(f)
-                                                     Catch ex As Exception
-                                                         If failure Is Nothing Then failure = ex
-                                                         f.Close()
-                                                     End Try
-                                                     sinceAnswer.Restart()
-                                                     Exit Sub
-                                                 End If
-                                             Next
+                                             ' The newest window: one that opens a message box while it loads is
+                                             ' not answered before that message box.
+                                             Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(w) w.Modal AndAlso w.Visible AndAlso Not seen.Contains(w))
+                                             If f IsNot Nothing Then
+                                                 tmr.Stop()
+                                                 seen.Add(f)
+                                                 watch()
+                                                 Try
+                                                     If seen.Count > answers.Length Then Throw New Exception("Unexpected window: " & f.Text & " " & MessageText(f))
+                                                     answers(seen.Count - 1)(f)
+                                                 Catch ex As Exception
+                                                     If failure Is Nothing Then failure = ex
+                                                     f.Close()
+                                                 End Try
+                                                 sinceAnswer.Restart()
+                                                 Exit Sub
+                                             End If
                                              If sinceAnswer.ElapsedMilliseconds < 5000 Then Exit Sub
                                              For Each f In seen
                                                  If Not f.IsDisposed AndAlso f.Visible Then
