@@ -1,5 +1,3 @@
-Imports FindExpress
-
 ''' <summary>
 ''' The FindExpress control on a form, over a small table of students.
 ''' </summary>

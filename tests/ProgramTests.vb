@@ -33,7 +33,7 @@ Public Class ProgramTests
 
     <Fact>
     Public Sub Pick_ClickedRowThenEnter_PutsThatStudentsIdInFrmMain()
-        Dim ids As List(Of Integer) = Nothing
+        Dim ids As List(Of Integer) = Nothing, columns As Integer
         Dim offset As Size
         OpenDialog(Sub(dlg, fe)
                        offset = New Size(dlg.Location.X - main.Location.X, dlg.Location.Y - main.Location.Y)
@@ -41,11 +41,13 @@ Public Class ProgramTests
                        PressKey(Part(Of TextBox)(fe, "txtFind"), Keys.Enter)
                        ids = GridIds(fe)
                        Dim grid = Part(Of DataGrid)(fe, "grdData")
+                       columns = CType(grid.DataSource, DataView).Table.Columns.Count
                        ClickCell(grid, 1, 1)
                        PressKey(Focused(dlg), Keys.Enter)
                    End Sub)
         Assert.Equal(New Size(100, 100), offset)
         Assert.Equal(New List(Of Integer) From {1, 3, 5}, ids)
+        Assert.Equal(4, columns)
         Assert.Equal("3", Part(Of TextBox)(main, "txtCode").Text)
     End Sub
 
