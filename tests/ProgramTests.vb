@@ -32,6 +32,12 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
+    Public Sub Start_TheProgramOpensFrmMain()
+        Assert.Same(GetType(frmMain), GetType(frmMain).Assembly.EntryPoint.DeclaringType)
+        Assert.True(Part(Of TextBox)(main, "txtCode").Visible)
+    End Sub
+
+    <Fact>
     Public Sub Pick_ClickedRowThenEnter_PutsThatStudentsIdInFrmMain()
         Dim ids As List(Of Integer) = Nothing, columns As Integer
         Dim offset As Size
