@@ -44,8 +44,7 @@ Public Class ControlTests
         Assert.Equal(HorizontalAlignment.Right, style.GridColumnStyles(0).Alignment)
 
         ' Enter in the find box searches again, here with a quote that must stay literal.
-        Part(Of TextBox)(fe, "txtFind").Text = "O'B"
-        PressKey(Part(Of TextBox)(fe, "txtFind"), Keys.Enter)
+        Search(fe, "O'B")
         Assert.Equal(New List(Of Integer) From {2}, GridIds(fe))
         Assert.Empty(errors)
     End Sub

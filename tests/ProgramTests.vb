@@ -26,11 +26,6 @@ Public Class ProgramTests
                  Sub(dlg) answer(dlg, Part(Of FindExpress.FindExpress)(dlg, "FindExpress1")))
     End Sub
 
-    Private Shared Sub Search(ByVal fe As FindExpress.FindExpress, ByVal text As String)
-        Part(Of TextBox)(fe, "txtFind").Text = text
-        PressKey(Part(Of TextBox)(fe, "txtFind"), Keys.Enter)
-    End Sub
-
     <Fact>
     Public Sub Start_TheProgramOpensFrmMain()
         Assert.Same(GetType(frmMain), GetType(frmMain).Assembly.EntryPoint.DeclaringType)

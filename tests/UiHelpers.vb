@@ -15,6 +15,14 @@ Module UiHelpers
     End Sub
 
     ''' <summary>
+    ''' Types text into the control's find box and presses Enter there.
+    ''' </summary>
+    Sub Search(ByVal fe As FindExpress.FindExpress, ByVal text As String)
+        Part(Of TextBox)(fe, "txtFind").Text = text
+        PressKey(Part(Of TextBox)(fe, "txtFind"), Keys.Enter)
+    End Sub
+
+    ''' <summary>
     ''' A mouse click on a grid cell: the grid takes the focus, then handles the button press.
     ''' </summary>
     Sub ClickCell(ByVal grid As DataGrid, ByVal row As Integer, ByVal column As Integer)
