@@ -64,6 +64,15 @@ Public Class ControlTests
         Assert.Equal(New List(Of Integer) From {3}, Find("ID", "3"))
         Assert.Equal(New List(Of Integer) From {1, 4}, Find("Enrolled", "2004-09-10"))
         Assert.Equal(New List(Of Integer) From {2, 4}, Find("Active", "False"))
+        ' An empty box lists every row, and a date is read in the user's day-first culture.
+        Assert.Equal(New List(Of Integer) From {1, 2, 3, 4}, Find("ID", ""))
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("el-GR")
+            Assert.Equal(New List(Of Integer) From {3}, Find("Enrolled", "12/9/2005"))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
         Assert.Empty(errors)
     End Sub
 
@@ -100,10 +109,14 @@ Public Class ControlTests
         Part(Of Button)(fe, "btnOK").PerformClick()
         Assert.StartsWith("Δεν έχει καθοριστεί το ReturnField", errors.Last())
 
+        fe.ReturnField = "Surname"
+        Send(Grid, "OnDoubleClick", EventArgs.Empty)
+        Assert.StartsWith("Το ReturnField δεν είναι πεδίο εμφάνισης", errors.Last())
+
         fe.DisplayFields = "Missing:Missing:System.String:Left:90"
         Find("Surname", "Pap")
         Assert.StartsWith("Δεν μπορώ να δημιουργήσω τον tbl", errors.Last())
-        Assert.Equal(5, errors.Count)
+        Assert.Equal(6, errors.Count)
     End Sub
 
     <Fact>
@@ -143,12 +156,15 @@ Public Class ControlTests
         Assert.Equal(HorizontalAlignment.Center, second.Alignment)
         Assert.Equal(120, second.ColWidth)
         Assert.Equal(text, fe.ArrayListToString(items))
-        fe.DisplayFields = text
-        Assert.Equal(text, fe.DisplayFields)
 
         Assert.Null(fe.StringToArrayList("ID:Code:System.Int32"))
         Assert.Null(fe.StringToArrayList("ID:Code:System.Int32:Right:wide"))
-        Assert.Equal(2, errors.Count)
+        ' Unreadable text leaves no display fields, and readable text can be set after it.
+        fe.DisplayFields = "ID:Code:System.Int32"
+        Assert.Equal("", fe.DisplayFields)
+        fe.DisplayFields = text
+        Assert.Equal(text, fe.DisplayFields)
+        Assert.Equal(3, errors.Count)
     End Sub
 
     <Fact>
@@ -165,6 +181,7 @@ Public Class ControlTests
 
     <Fact>
     Public Sub Appearance_ReachesEachPartAndTheNextSearch()
+        Find("Surname", "Pap")
         Dim big As New Font(FontFamily.GenericSerif, 12)
         fe.ForeColorTextbox = Color.Red
         fe.FontTextbox = big

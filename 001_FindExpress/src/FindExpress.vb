@@ -195,8 +195,9 @@ Public Class FindExpress
             If Value = "" Then _FieldsArrayList.Clear() : Exit Property
             _FieldsArrayList.Clear()
             ' StringToArrayList raises OnErrorFindExpress and returns Nothing when the text can't
-            ' be converted.
+            ' be converted. The list then stays empty, as for an empty text.
             _FieldsArrayList = StringToArrayList(Value)
+            If _FieldsArrayList Is Nothing Then _FieldsArrayList = New ArrayList
         End Set
     End Property
 
@@ -458,10 +459,12 @@ Public Class FindExpress
                 If _FieldsArrayListItem.Caption = oldCaption Then
                     _FieldsArrayListItem.Caption = newCaption
                     _FieldsArrayList(i) = _FieldsArrayListItem
-                    ' This relies on AllFieldsArrayList holding the same item at index i as
-                    ' _FieldsArrayList. That holds right after CreateFieldsArrayList, which adds
-                    ' each item to both lists in the same order.
-                    AllFieldsArrayList(i) = _FieldsArrayListItem
+                    ' DisplayFields may have narrowed or reordered _FieldsArrayList, so the item of
+                    ' AllFieldsArrayList is found by its field name, and only its caption changes.
+                    For j As Integer = 0 To AllFieldsArrayList.Count - 1
+                        Dim AllItem As FieldsArrayListItem = AllFieldsArrayList(j)
+                        If AllItem.FieldName = _FieldsArrayListItem.FieldName Then AllItem.Caption = newCaption : AllFieldsArrayList(j) = AllItem
+                    Next j
                 End If
             Next i
         End If
@@ -517,7 +520,7 @@ Public Class FindExpress
             ' _FieldsArrayListItem is reused on every pass. Add stores a boxed copy, so later
             ' passes don't change items already added.
             _FieldsArrayListItem.FieldName = column.ColumnName
-            _FieldsArrayListItem.Caption = column.ColumnName
+            _FieldsArrayListItem.Caption = column.Caption
             _FieldsArrayListItem.DataTypeOfField = column.DataType.ToString()
             ' Types are matched by their full name in upper case, for example System.Int32 becomes
             ' SYSTEM.INT32. Widths are in pixels: text 90 left, numbers 40 right, dates 70 right,
@@ -579,10 +582,15 @@ Public Class FindExpress
                 ' text stays literal. For example, O'Br becomes Name LIKE 'O''Br%'. Empty text
                 ' gives LIKE '%', which matches every row.
                 strFilter = strField + " LIKE '" + Replace(_FindValue, "'", "''") + "%'"
+            ElseIf Len(_FindValue) = 0 Then
+                ' An empty box on a field of another type lists every row too: an empty filter.
+                strFilter = ""
             ElseIf FindFieldDataType = "SYSTEM.DATETIME" Then
                 If CheckValid(_FindValue) Then
-                    ' Dates go in # delimiters, after IsDate has accepted the text.
-                    strFilter = strField + "=#" + _FindValue + "#"
+                    ' Dates go in # delimiters, after IsDate has accepted the text in the local
+                    ' culture. The filter reads dates in the invariant culture, so they are
+                    ' written in it.
+                    strFilter = strField + "=#" + CDate(_FindValue).ToString(System.Globalization.CultureInfo.InvariantCulture) + "#"
                 Else
                     ' A value of the wrong type shows a message box instead of raising
                     ' OnErrorFindExpress, and focus returns to the textbox.
@@ -865,7 +873,12 @@ Public Class FindExpress
             If dr >= 0 And dr < Me._objDataView.Count Then
                 ' CurrentRowIndex is a position in _objDataView, the grid's data source.
                 ' ReturnField must name a column of the copied table, which holds only the display
-                ' fields, so the return field has to be one of them.
+                ' fields, so a return field that is not one of them raises the error event.
+                If Not Me._objDataView.Table.Columns.Contains(ReturnField) Then
+                    ErrorMsg = "Το ReturnField δεν είναι πεδίο εμφάνισης στο Grid"
+                    RaiseEvent OnErrorFindExpress()
+                    Exit Sub
+                End If
                 _BoundValue = Me._objDataView.Item(dr)(ReturnField)
                 RaiseEvent OnSelected()
             Else
