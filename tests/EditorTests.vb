@@ -31,6 +31,16 @@ Public Class EditorTests
     ''' </summary>
     Private ReadOnly source As New FindExpress.FindExpress With {.DataTableSource = StudentsTable()}
 
+    ''' <summary>
+    ''' The texts of the message boxes answered by Say, which closes each.
+    ''' </summary>
+    Private ReadOnly messages As New List(Of String)
+
+    Private Sub Say(ByVal box As Form)
+        messages.Add(MessageText(box))
+        box.Close()
+    End Sub
+
     Private Shared Function Edit(ByVal editor As UITypeEditor, ByVal value As Object, ByVal ParamArray answers() As Action(Of Form)) As Object
         Dim result As Object = Nothing
         RunModal(Sub() result = editor.EditValue(Nothing, New EditorService, value), answers)
@@ -39,6 +49,9 @@ Public Class EditorTests
 
     <Fact>
     Public Sub FieldEditor_ListsEveryField_OkOrDoubleClickSets_CancelKeeps()
+        ' A caption set after DisplayFields has narrowed the display list loses no listed field.
+        source.DisplayFields = "Surname:Surname:System.String:Left:90"
+        source.SetCaption("Surname", "Last name")
         Dim listed As New List(Of String)
         Dim picked = Edit(New FindBoundTypeEditor, "ID", Sub(dlg)
                                                             Dim lst = Part(Of ListBox)(dlg, "LstFields")
@@ -67,7 +80,7 @@ Public Class EditorTests
     Public Sub DisplayFieldsEditor_SavedFieldsFirst_MoveEditAndOkWriteTheCheckedInListOrder()
         Const saved As String = "Surname:Name:System.String:Left:90:ID:Code:System.Int32:Right:40"
         Dim listed As New List(Of String), checks As New List(Of Boolean)
-        Dim widthMessage As String = Nothing, widthRefused As Boolean
+        Dim captionKept As String = Nothing, widthRefused As Boolean
         Dim result = Edit(New DisplayFieldsTypeEditor, saved,
                           Sub(dlg)
                               Dim lst = Part(Of CheckedListBox)(dlg, "chkListFields")
@@ -81,6 +94,9 @@ Public Class EditorTests
                               Part(Of Button)(dlg, "btnUpArrow").PerformClick()
                               Dim caption = Part(Of TextBox)(dlg, "txtCaption"), width = Part(Of TextBox)(dlg, "txtWidth")
                               Dim alignment = Part(Of ComboBox)(dlg, "cboAlignment")
+                              caption.Text = "Joined:2004"
+                              Send(caption, "OnValidating", New CancelEventArgs)
+                              captionKept = caption.Text
                               caption.Text = "Joined"
                               Send(caption, "OnValidating", New CancelEventArgs)
                               width.Text = "abc"
@@ -96,13 +112,11 @@ Public Class EditorTests
                               Part(Of Button)(dlg, "BtnDownArrow").PerformClick()
                               Part(Of Button)(dlg, "btnOK").PerformClick()
                           End Sub,
-                          Sub(box)
-                              widthMessage = MessageText(box)
-                              box.Close()
-                          End Sub)
+                          AddressOf Say, AddressOf Say)
         Assert.Equal({"Surname", "ID", "Enrolled", "Active"}, listed)
         Assert.Equal({True, True, False, False}, checks)
-        Assert.Equal("Πρέπει να δώσετε ακέραιο αριθμό στο Width", widthMessage)
+        Assert.Equal({"Το Caption δεν μπορεί να περιέχει ':'", "Πρέπει να δώσετε ακέραιο αριθμό στο Width"}, messages)
+        Assert.Equal("Enrolled", captionKept)
         Assert.True(widthRefused)
         Assert.Equal("Enrolled:Joined:System.DateTime:Center:85:Surname:Name:System.String:Left:90:ID:Code:System.Int32:Right:40", result)
 
@@ -116,13 +130,8 @@ Public Class EditorTests
     <Fact>
     Public Sub Editors_WithNoDataTableSource_SayTheListIsEmptyAndClose()
         Dim unsourced As New FindExpress.FindExpress
-        Dim messages As New List(Of String)
-        Dim say As Action(Of Form) = Sub(box)
-                                         messages.Add(MessageText(box))
-                                         box.Close()
-                                     End Sub
-        Assert.Equal("ID", Edit(New FindBoundTypeEditor, "ID", say))
-        Assert.Equal("", Edit(New DisplayFieldsTypeEditor, "", say))
+        Assert.Equal("ID", Edit(New FindBoundTypeEditor, "ID", AddressOf Say))
+        Assert.Equal("", Edit(New DisplayFieldsTypeEditor, "", AddressOf Say))
         Assert.StartsWith("Δεν βρίσκω πεδία για επιλογή", messages(0))
         Assert.StartsWith("Η λίστα πεδίων είναι κενή", messages(1))
     End Sub

@@ -10,23 +10,26 @@ Public Class DisplayFieldsTypeEditor
         Dim ErrMsg As String = ""
         Try
             EdSvc = CType(provider.GetService(GetType(IWindowsFormsEditorService)), IWindowsFormsEditorService)
-            Dim F As New frmDisplayFieldsEditor(CType(value, String))
-            EdSvc.ShowDialog(F)
-            ' A cancelled dialog returns the property value unchanged.
-            If F.DialogResult = DialogResult.OK Then
-                Dim S As String = ConvertArrayListToString(F.SelectedFields, ErrMsg)
-                ' If the fields cannot be turned back into text, the old text is kept.
-                If ErrMsg.Length > 0 Then
-                    MsgBox(ErrMsg, 48 + 0, "DisplayFieldsEditor")
-                    Return CType(value, String)
+            Using F As New frmDisplayFieldsEditor(CType(value, String))
+                EdSvc.ShowDialog(F)
+                ' A cancelled dialog returns the property value unchanged.
+                If F.DialogResult = DialogResult.OK Then
+                    Dim S As String = ConvertArrayListToString(F.SelectedFields, ErrMsg)
+                    ' If the fields cannot be turned back into text, the old text is kept.
+                    If ErrMsg.Length > 0 Then
+                        MsgBox(ErrMsg, 48 + 0, "DisplayFieldsEditor")
+                        Return CType(value, String)
+                    Else
+                        Return S
+                    End If
                 Else
-                    Return S
+                    Return value
                 End If
-            Else
-                Return value
-            End If
+            End Using
         Catch ex As Exception
+            ' After the message is shown the property value is returned unchanged.
             MsgBox(ex.Message)
+            Return value
         End Try
     End Function
 

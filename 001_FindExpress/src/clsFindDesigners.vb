@@ -19,7 +19,7 @@ Module Module1
     Dim fields As String = ""
     Dim strAlignment As String
     Try
-      If FieldsArrayList Is Nothing Or FieldsArrayList.Count = 0 Then Return ""
+      If FieldsArrayList Is Nothing OrElse FieldsArrayList.Count = 0 Then Return ""
       For i As Integer = 0 To FieldsArrayList.Count - 1
         _FieldsArrayListItem = CType(FieldsArrayList.Item(i), FieldsArrayListItem)
         If fields.Length > 0 Then fields &= ":"
@@ -115,13 +115,15 @@ Public Class FindBoundTypeEditor
        CType(provider.GetService( _
         GetType(IWindowsFormsEditorService)), _
          IWindowsFormsEditorService)
-      Dim frmFindBoundTypeEditor As New frmFindBoundEditor(CStr(value))
-      ' The dialog is modal, and FieldName is read only after it closes.
-      editorService.ShowDialog(frmFindBoundTypeEditor)
-      Return frmFindBoundTypeEditor.FieldName
+      Using frmFindBoundTypeEditor As New frmFindBoundEditor(CStr(value))
+        ' The dialog is modal, and FieldName is read only after it closes.
+        editorService.ShowDialog(frmFindBoundTypeEditor)
+        Return frmFindBoundTypeEditor.FieldName
+      End Using
     Catch ex As Exception
-      ' After the message is shown the function returns Nothing.
+      ' After the message is shown the property value is returned unchanged.
       MsgBox(ex.Message)
+      Return value
     End Try
 
   End Function

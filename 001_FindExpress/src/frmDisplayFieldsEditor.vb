@@ -207,6 +207,15 @@ Public Class frmDisplayFieldsEditor
     End Sub
 
     Private Sub txtCaption_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtCaption.Validating
+        ' ":" separates the values of the saved DisplayFields text, so a caption with it is
+        ' refused: the box gets back the caption the field has, and keeps the focus.
+        If txtCaption.Text.Contains(":") Then
+            MsgBox("Το Caption δεν μπορεί να περιέχει ':'", 64, "Λάθος Caption")
+            txtCaption.Text = CurrentFieldArrayListItem.Caption
+            txtCaption.Select()
+            e.Cancel = True
+            Exit Sub
+        End If
         CurrentFieldArrayListItem.Caption = txtCaption.Text
         UpdateFieldItem()
     End Sub

@@ -30,9 +30,10 @@ Public Class frmFindBoundEditor
     End Set
   End Property
   Private Sub frmFindBoundEditor_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-    If Module1.AllFieldsArrayList Is Nothing Or Module1.AllFieldsArrayList.Count = 0 Then
+    If Module1.AllFieldsArrayList Is Nothing OrElse Module1.AllFieldsArrayList.Count = 0 Then
       MsgBox("Δεν βρίσκω πεδία για επιλογή. Ίσως δεν έχει οριστεί η ιδιότητα DataTableSource", MsgBoxStyle.OkOnly + vbExclamation, "Σφάλμα")
       Me.Close()
+      Exit Sub
     End If
     For i As Integer = 0 To AllFieldsArrayList.Count - 1
       _FieldArrayListItem = CType(AllFieldsArrayList.Item(i), FieldsArrayListItem)
