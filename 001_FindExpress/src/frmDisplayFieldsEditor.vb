@@ -137,11 +137,11 @@ Public Class frmDisplayFieldsEditor
         If i <= 0 Then Exit Sub
         ' Both check states are read before the swap and set again afterwards, so each check mark
         ' moves with its field.
-        Dim ChkVal1 As CheckState = CType(chkListFields.GetItemChecked(i - 1), CheckState)
-        Dim ChkVal2 As CheckState = CType(chkListFields.GetItemChecked(i), CheckState)
-        Dim cobtj As Object = chkListFields.Items(i - 1)
+        Dim ChkVal1 As Boolean = chkListFields.GetItemChecked(i - 1)
+        Dim ChkVal2 As Boolean = chkListFields.GetItemChecked(i)
+        Dim movedItem As Object = chkListFields.Items(i - 1)
         chkListFields.Items(i - 1) = chkListFields.Items(i)
-        chkListFields.Items(i) = cobtj
+        chkListFields.Items(i) = movedItem
         chkListFields.SetItemChecked(i - 1, ChkVal2)
         chkListFields.SetItemChecked(i, ChkVal1)
         ' Setting SelectedIndex raises SelectedIndexChanged, which reloads the editors for the
@@ -153,11 +153,11 @@ Public Class frmDisplayFieldsEditor
         Dim i As Integer = chkListFields.SelectedIndex
         ' The last item cannot move down. It also returns when nothing is selected (-1).
         If i < 0 OrElse i >= chkListFields.Items.Count - 1 Then Exit Sub
-        Dim ChkVal1 As CheckState = CType(chkListFields.GetItemChecked(i + 1), CheckState)
-        Dim ChkVal2 As CheckState = CType(chkListFields.GetItemChecked(i), CheckState)
-        Dim cobtj As Object = chkListFields.Items(i)
+        Dim ChkVal1 As Boolean = chkListFields.GetItemChecked(i + 1)
+        Dim ChkVal2 As Boolean = chkListFields.GetItemChecked(i)
+        Dim movedItem As Object = chkListFields.Items(i)
         chkListFields.Items(i) = chkListFields.Items(i + 1)
-        chkListFields.Items(i + 1) = cobtj
+        chkListFields.Items(i + 1) = movedItem
         chkListFields.SetItemChecked(i + 1, ChkVal2)
         chkListFields.SetItemChecked(i, ChkVal1)
         chkListFields.SelectedIndex = i + 1
