@@ -17,7 +17,7 @@ Public Class DisplayFieldsTypeEditor
                     Dim S As String = ConvertArrayListToString(F.SelectedFields, ErrMsg)
                     ' If the fields cannot be turned back into text, the old text is kept.
                     If ErrMsg.Length > 0 Then
-                        MsgBox(ErrMsg, 48 + 0, "DisplayFieldsEditor")
+                        MsgBox(ErrMsg, MsgBoxStyle.Exclamation, "DisplayFieldsEditor")
                         Return CType(value, String)
                     Else
                         Return S

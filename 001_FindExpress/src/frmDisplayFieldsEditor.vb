@@ -28,16 +28,16 @@ Public Class frmDisplayFieldsEditor
 
     ''' <summary>
     ''' Each check closes the dialog before it is shown: no fields to offer, unreadable saved text
-    ''' from the constructor, or a failed list build. MsgBox style 48 is the exclamation icon.
+    ''' from the constructor, or a failed list build.
     ''' </summary>
     Private Sub frmDisplayFieldsEditor_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If AllFieldsArrayList Is Nothing OrElse AllFieldsArrayList.Count = 0 Then
-            MsgBox("Η λίστα πεδίων είναι κενή. Ίσως δεν έχει οριστεί η ιδιότητα DataTableSource", 48 + 0, "Κενή λίστα")
+            MsgBox("Η λίστα πεδίων είναι κενή. Ίσως δεν έχει οριστεί η ιδιότητα DataTableSource", MsgBoxStyle.Exclamation, "Κενή λίστα")
             Me.Close()
             Exit Sub
         End If
         If ErrMsg.Length > 0 Then
-            MsgBox(ErrMsg, 48 + 0, "DisplayFieldsEditor")
+            MsgBox(ErrMsg, MsgBoxStyle.Exclamation, "DisplayFieldsEditor")
             Me.Close()
             Exit Sub
         End If
@@ -86,7 +86,7 @@ Public Class frmDisplayFieldsEditor
             Next
             Return True
         Catch ex As Exception
-            MsgBox("Πρόβλημα στη δημιουργία του CheckListBox" & vbCrLf & ex.Message, 16, "Σφάλμα")
+            MsgBox("Πρόβλημα στη δημιουργία του CheckListBox" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "Σφάλμα")
             Return False
         End Try
     End Function
@@ -126,7 +126,7 @@ Public Class frmDisplayFieldsEditor
             UpdateFieldItem()
             e.Cancel = False
         Catch
-            MsgBox("Πρέπει να δώσετε ακέραιο αριθμό στο Width", 64, "Λάθος Width")
+            MsgBox("Πρέπει να δώσετε ακέραιο αριθμό στο Width", MsgBoxStyle.Information, "Λάθος Width")
             txtWidth.Select()
             e.Cancel = True
         End Try
@@ -189,7 +189,7 @@ Public Class frmDisplayFieldsEditor
             Next
             CurrentFieldArrayListItem = selObj
         Catch ex As Exception
-            MsgBox("Δεν μπορώ να παρουσιάσω τα στοιχεία του ListItem" & vbCrLf & ex.Message, 48 + 0, "Πληροφορίες πεδίου")
+            MsgBox("Δεν μπορώ να παρουσιάσω τα στοιχεία του ListItem" & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "Πληροφορίες πεδίου")
         End Try
     End Sub
 
@@ -210,7 +210,7 @@ Public Class frmDisplayFieldsEditor
         ' ":" separates the values of the saved DisplayFields text, so a caption with it is
         ' refused: the box gets back the caption the field has, and keeps the focus.
         If txtCaption.Text.Contains(":") Then
-            MsgBox("Το Caption δεν μπορεί να περιέχει ':'", 64, "Λάθος Caption")
+            MsgBox("Το Caption δεν μπορεί να περιέχει ':'", MsgBoxStyle.Information, "Λάθος Caption")
             txtCaption.Text = CurrentFieldArrayListItem.Caption
             txtCaption.Select()
             e.Cancel = True
