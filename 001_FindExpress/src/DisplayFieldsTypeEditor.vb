@@ -18,7 +18,7 @@ Public Class DisplayFieldsTypeEditor
                     ' If the fields cannot be turned back into text, the old text is kept.
                     If ErrMsg.Length > 0 Then
                         MsgBox(ErrMsg, MsgBoxStyle.Exclamation, "DisplayFieldsEditor")
-                        Return CType(value, String)
+                        Return value
                     Else
                         Return S
                     End If

@@ -31,7 +31,7 @@ Public Class FindExpress
     Private _BoundField As DataColumn
     Private _BoundValue As Object
     Private _FieldsArrayList As ArrayList
-    Private _ErrorMsg As Object
+    Private _ErrorMsg As String
     '---- Declarations for appearance properties --------------
     'Μεταβλητή αποθήκευσης του χρώματος προσκηνίου για το TextBox της εύρεσης
     Private _ForeColorTextBox As Color

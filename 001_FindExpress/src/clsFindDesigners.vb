@@ -64,7 +64,7 @@ Module Module1
         Dim strAlignment = myToks(i + 3)
         Dim ColWidth = myToks(i + 4)
         _FieldsArrayListItem.FieldName = FieldName
-        _FieldsArrayListItem.Caption = CType(Caption, String)
+        _FieldsArrayListItem.Caption = Caption
         _FieldsArrayListItem.DataTypeOfField = DataTypeOfField
         Select Case strAlignment
           Case "Left"
