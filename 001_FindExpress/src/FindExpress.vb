@@ -636,7 +636,6 @@ Public Class FindExpress
 
             ' A new table and view are made on each search, so the read-only flags are set again
             ' on the new view.
-            Me._objDataView = Nothing
             Me._objDataView = tbl.DefaultView
             With Me._objDataView
                 .AllowNew = False
@@ -914,16 +913,16 @@ Public Class FindExpress
 
     Public Function StringToArrayList(ByVal strFieldItems As String) As ArrayList
         Dim ErrorMsg As String
-        Dim ArrayList As New ArrayList
+        Dim fieldItems As ArrayList
         ErrorMsg = ""
         ' The converter reports failure through ErrorMsg, and in that case Nothing is returned.
-        ArrayList = Module1.ConvertStringToArrayList(strFieldItems, ErrorMsg)
+        fieldItems = Module1.ConvertStringToArrayList(strFieldItems, ErrorMsg)
         If ErrorMsg.Length > 0 Then
             Me.ErrorMsg = ErrorMsg
             RaiseEvent OnErrorFindExpress()
             Return Nothing
         Else
-            Return ArrayList
+            Return fieldItems
         End If
     End Function
 

@@ -21,8 +21,6 @@ Public Class frmDisplayFieldsEditor
     ''' </summary>
     Public Sub New(ByVal CurrentFields As String)
         InitializeComponent()
-        _SelectedFields = New ArrayList
-        _SelectedFields.Clear()
         _SelectedFields = ConvertStringToArrayList(CurrentFields, ErrMsg)
     End Sub
 
@@ -76,13 +74,11 @@ Public Class frmDisplayFieldsEditor
                         FieldFound = True
                         Exit For
                     End If
-                    SrcFieldsArrayListItem = New FieldsArrayListItem
                 Next
                 If Not FieldFound Then
                     tempFieldsArrayList.Add(FieldsArrayListItem)
                     chkListFields.Items.Add(FieldsArrayListItem.FieldName, False)
                 End If
-                FieldsArrayListItem = New FieldsArrayListItem
             Next
             Return True
         Catch ex As Exception

@@ -34,7 +34,6 @@ Public Class frmFindExpress
         daStudents = New OleDbDataAdapter("Select * from ΜΑΘΗΤΕΣ", strConn)
         dsStudents = New DataSet
         daStudents.Fill(dsStudents, "Students")
-        Tbl = New DataTable
         Tbl = dsStudents.Tables("Students")
 
         ' FindField, ReturnField and each FieldName must match column names of ΜΑΘΗΤΕΣ exactly.
