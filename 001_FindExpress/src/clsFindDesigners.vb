@@ -115,10 +115,10 @@ Public Class FindBoundTypeEditor
        CType(provider.GetService( _
         GetType(IWindowsFormsEditorService)), _
          IWindowsFormsEditorService)
-      Using frmFindBoundTypeEditor As New frmFindBoundEditor(CStr(value))
+      Using frm As New frmFindBoundEditor(CStr(value))
         ' The dialog is modal, and FieldName is read only after it closes.
-        editorService.ShowDialog(frmFindBoundTypeEditor)
-        Return frmFindBoundTypeEditor.FieldName
+        editorService.ShowDialog(frm)
+        Return frm.FieldName
       End Using
     Catch ex As Exception
       ' After the message is shown the property value is returned unchanged.
